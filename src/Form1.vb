@@ -84,8 +84,8 @@ Public Class Form1
         ' and Ynum must be positive; zero makes the quotient infinite and its conversion throws.
         daa = NX / Xnum
         dbb = NY / Ynum
-        Dim XA(daa + 1, dbb + 1) As Integer
-        Dim YA(daa + 1, dbb + 1) As Integer
+        Dim XA(daa + 1, dbb + 2) As Integer
+        Dim YA(daa + 1, dbb + 2) As Integer
         Dim S((2 * daa + 1) * (2 * dbb + 1)) As Integer
         Dim T2((2 * daa + 1) * (2 * dbb + 1)) As Integer
         Dim X1, X2, Y1, Y2 As Integer
@@ -203,10 +203,9 @@ Public Class Form1
                     X2 = XA(i, j + 1)
                     Y2 = YA(i, j + 1)
 
-                    ' X2 is a screen column used directly as an index into S and T2, so a point
-                    ' projected left of the picture throws IndexOutOfRangeException. T2 starts at
-                    ' the picture height, so any end above the bottom edge passes on first visit.
-                    If Y2 < T2(X2) Or Y2 > S(X2) Then
+                    ' T2 starts at the picture height, so any end above the bottom edge passes on
+                    ' first visit.
+                    If Y2 < T2(i) Or Y2 > S(i) Then
                         T2(i) = Y2
                         S(i) = Y2
                         g.DrawLine(pen, X1, Y1, X2, Y2)
@@ -225,7 +224,7 @@ Public Class Form1
                     Y1 = YA(i, j)
                     X2 = XA(i + 1, j)
                     Y2 = YA(i + 1, j)
-                    If Y2 < T2(X2) Or Y2 > S(X2) Then
+                    If Y2 < T2(j) Or Y2 > S(j) Then
                         T2(j) = Y2
                         S(j) = Y2
                         g.DrawLine(pen, X1, Y1, X2, Y2)
@@ -244,7 +243,7 @@ Public Class Form1
                     X2 = XA(i, j + 1)
                     Y2 = YA(i, j + 1)
 
-                    If Y2 < T2(X2) Or Y2 > S(X2) Then
+                    If Y2 < T2(i) Or Y2 > S(i) Then
                         T2(i) = Y2
                         S(i) = Y2
 
@@ -262,7 +261,7 @@ Public Class Form1
                     Y1 = YA(i, j)
                     X2 = XA(i + 1, j)
                     Y2 = YA(i + 1, j)
-                    If Y2 < T2(X2) Or Y2 > S(X2) Then
+                    If Y2 < T2(j) Or Y2 > S(j) Then
                         T2(j) = Y2
                         S(j) = Y2
 
@@ -976,8 +975,8 @@ ppp:
         dvv = 5
         daa = NX / Xnum
         dbb = NY / Ynum
-        Dim XA(daa + 1, dbb + 1) As Integer
-        Dim YA(daa + 1, dbb + 1) As Integer
+        Dim XA(daa + 1, dbb + 2) As Integer
+        Dim YA(daa + 1, dbb + 2) As Integer
         Dim S((2 * daa + 1) * (2 * dbb + 1)) As Integer
         Dim T2((2 * daa + 1) * (2 * dbb + 1)) As Integer
         Dim X1, X2, Y1, Y2 As Integer
@@ -1087,7 +1086,7 @@ ppp:
                         X2 = XA(i, j + 1)
                         Y2 = YA(i, j + 1)
 
-                        If Y2 < T2(X2) Or Y2 > S(X2) Then
+                        If Y2 < T2(i) Or Y2 > S(i) Then
                             T2(i) = Y2
                             S(i) = Y2
                             g.DrawLine(pen, X1, Y1, X2, Y2)
@@ -1106,7 +1105,7 @@ ppp:
                         Y1 = YA(i, j)
                         X2 = XA(i + 1, j)
                         Y2 = YA(i + 1, j)
-                        If Y2 < T2(X2) Or Y2 > S(X2) Then
+                        If Y2 < T2(j) Or Y2 > S(j) Then
                             T2(j) = Y2
                             S(j) = Y2
                             g.DrawLine(pen, X1, Y1, X2, Y2)
@@ -1125,7 +1124,7 @@ ppp:
                         X2 = XA(i, j + 1)
                         Y2 = YA(i, j + 1)
 
-                        If Y2 < T2(X2) Or Y2 > S(X2) Then
+                        If Y2 < T2(i) Or Y2 > S(i) Then
                             T2(i) = Y2
                             S(i) = Y2
 
@@ -1143,7 +1142,7 @@ ppp:
                         Y1 = YA(i, j)
                         X2 = XA(i + 1, j)
                         Y2 = YA(i + 1, j)
-                        If Y2 < T2(X2) Or Y2 > S(X2) Then
+                        If Y2 < T2(j) Or Y2 > S(j) Then
                             T2(j) = Y2
                             S(j) = Y2
 
