@@ -13,6 +13,7 @@ Public Class Form1
     Dim xx, yy As Double
     Dim Sx0, Sy0, Sx, Sy As Integer
     Dim i, j As Integer
+    Dim animation As Integer
 
     Dim SinTheta, CosTheta, SinPhi, CosPhi As Double
     Dim STheta, CTheta As Double
@@ -136,7 +137,7 @@ Public Class Form1
                 ' Eye coordinates for azimuth ThetaV and zenith PhiV; adding LeeV places the eye
                 ' LeeV units from the origin.
                 Xe = -xx * SinTheta + yy * CosTheta
-                Ye = -xx * CosTheta * SinPhi - yy * SinTheta * CosPhi + retZ * SinPhi
+                Ye = -xx * CosTheta * CosPhi - yy * SinTheta * CosPhi + retZ * SinPhi
                 Ze = -xx * CosTheta * SinPhi - yy * SinTheta * SinPhi - retZ * CosPhi + LeeV
 
                 ' Perspective divide with LssV as the screen distance; Sy subtracts because screen
@@ -309,7 +310,7 @@ Public Class Form1
         Public k, L, C, Cg As Double
         Public d, T As Double  ''水深 週期
         Public time As Double     ''時間
-        Public retZ As Integer
+        Public retZ As Double
         Dim gamma As Double
         Dim alpha As Double
         Dim beta As Double
@@ -418,7 +419,7 @@ Public Class Form1
             Dim df1 As Double
             Dim df2 As Double
             ' With nspec = 64, df1 = 0.95/64 ≈ 0.0148, so bin frequencies df1·(i-1) run from 0 to
-            ' about 0.94. df2 = 19/64 ≈ 0.30 s is the period step passed to Newton.
+            ' about 0.94.
             df1 = (df_s - df_e) / nspec
             df2 = (main_e - main_s) / nspec
             Dim PI As Double = 2 * Math.PI
@@ -463,7 +464,7 @@ Public Class Form1
                     ' exp(-25) is about 1.4e-11; below that cutoff the peak factor is taken as 1
                     ' and the spectrum as zero.
                     If f2 < -25 Then f0 = 1.0      '尖峰因素
-                    If f2 >= -25 Then f0 = gamma * Exp(f2)
+                    If f2 >= -25 Then f0 = gamma ^ Exp(f2)
                     If f1 < -25 Then
                         spc(i) = 0.0
                     End If
@@ -510,11 +511,11 @@ Public Class Form1
 
                         c1 = Thetaa
                         c2 = Thetaa - PR
-                        For XXX = 1 To (Iww + 1)
+                        For XXX = 1 To Iww
                             ' This is the reduction formula: each pass raises the cosine power by
                             ' two, and the term at -π/2 vanishes because the cosine there is zero.
-                            ' After the loop, c1 is the area under cos^(2(Iww+1)) from -π/2 to
-                            ' Thetaa - π/2.
+                            ' After the loop, c1 is the area under cos^(2·Iww) from -π/2 to
+                            ' Thetaa - π/2, the same power as co.
                             c1 = (Math.Sin(c2) * (Math.Cos(c2) ^ (2 * XXX - 1)) +
                             ((2 * (XXX) - 1) * (c1))) / (2 * (XXX))
                         Next 'NEXT XXX
@@ -556,14 +557,16 @@ ppp:
             ' neighbouring points and successive frames on one coherent surface.
             seed = Idum
             For i = 1 To nspec
-                omg = df2 * i
-                ' Newton treats omg as a period and overwrites k, L, C and Cg, so wb and asw must
-                ' follow it to use this bin's k. After the loop those fields describe the last
-                ' bin, whose period is df2·nspec = 19 s, not the input period.
+                omg = 1 / (df1 * (i - 1))
+                ' omg is the period of this bin's frequency df1·(i-1). Newton overwrites k, L, C
+                ' and Cg, so wb and asw must follow it to use this bin's k; bin 1 (f = 0) gets NaN,
+                ' which its zero energy leaves unused. After the loop those fields describe the
+                ' last bin, whose period is 1/(df1·(nspec-1)) ≈ 1.07 s for nspec = 64, not the
+                ' input period.
                 Newton(d, omg)
 
-                wb = k * x * Cos(mainD) 'Cos
-                asw = k * y * Sin(mainD) 'Sin
+                wb = k * x
+                asw = k * y
 
                 For ii = 1 To numD
 
@@ -571,22 +574,19 @@ ppp:
                     ranNum1 = ran / 2 ^ 15
                     ranP = ranNum1 * PI
                     seed = ran
-                    lomg = PI * df1 * i
+                    lomg = PI * df1 * (i - 1)
                     If spc(i) <> 0 Then
 
-                        ' Each component has amplitude √(2·df1·S(f)), and each of the numD
-                        ' directions adds a full component with its own phase. Bins with zero
-                        ' energy are skipped but still draw a random number, so the phase sequence
-                        ' does not depend on the spectrum.
-                        serN = serN + Sqrt(2 * df1 * spc(i)) *
+                        ' Each of the numD directions adds a component of amplitude
+                        ' √(2·df1·S(f)/numD) with its own phase, so together they carry the bin's
+                        ' energy. Bins with zero energy are skipped but still draw a random
+                        ' number, so the phase sequence does not depend on the spectrum.
+                        serN = serN + Sqrt(2 * df1 * spc(i) / numD) *
                             Math.Cos(wb * Math.Cos(NUM(ii)) +
                             asw * Math.Sin(NUM(ii)) - lomg * time + ranP)
                     End If
                 Next
             Next
-            ' Assigning to the Integer retZ rounds the sum to the nearest whole number, with ties
-            ' going to even. Elevations under 0.5 in magnitude therefore become 0 before the form
-            ' multiplies by 5.
             retZ = serN
 
         End Sub
@@ -694,7 +694,7 @@ ppp:
 
                         c1 = Thetaa
                         c2 = Thetaa - PR
-                        For XXX = 1 To (Iww + 1)
+                        For XXX = 1 To Iww
                             c1 = (Math.Sin(c2) * (Math.Cos(c2) ^ (2 * XXX - 1)) +
                             ((2 * (XXX) - 1) * (c1))) / (2 * (XXX))
                         Next 'NEXT XXX
@@ -735,21 +735,21 @@ ppp:
 
             seed = Idum
             For i = 1 To nspec
-                omg = df2 * i
+                omg = 1 / (df1 * (i - 1))
                 Newton(d, omg)
 
                 '按頻率..........................
-                wb = k * x * Cos(mainD) 'Cos
-                asw = k * y * Sin(mainD) 'Sin
+                wb = k * x
+                asw = k * y
                 '按方向............................
                 For ii = 1 To numD
                     ran = (12869 * seed + 6925) Mod 32768
                     ranNum1 = ran / 2 ^ 15
                     ranP = ranNum1 * PI
                     seed = ran
-                    lomg = PI * df1 * i
+                    lomg = PI * df1 * (i - 1)
                     If spc(i) <> 0 Then
-                        serN = serN + Sqrt(2 * df1 * spc(i)) *
+                        serN = serN + Sqrt(2 * df1 * spc(i) / numD) *
                         Math.Cos(wb * Math.Cos(NUM(ii)) +
                         asw * Math.Sin(NUM(ii)) - lomg * time + ranP)
                     End If
@@ -851,7 +851,7 @@ ppp:
 
                         c1 = Thetaa
                         c2 = Thetaa - PR
-                        For XXX = 1 To (Iww + 1)
+                        For XXX = 1 To Iww
                             c1 = (Math.Sin(c2) * (Math.Cos(c2) ^ (2 * XXX - 1)) +
                             ((2 * (XXX) - 1) * (c1))) / (2 * (XXX))
                         Next 'NEXT XXX
@@ -890,21 +890,21 @@ ppp:
 
             seed = Idum
             For i = 1 To nspec
-                omg = df2 * i
+                omg = 1 / (df1 * (i - 1))
                 Newton(d, omg)
 
                 '按頻率..........................
-                wb = k * x * Cos(mainD) 'Cos
-                asw = k * y * Sin(mainD) 'Sin
+                wb = k * x
+                asw = k * y
                 '按方向............................
                 For ii = 1 To numD
                     ran = (12869 * seed + 6925) Mod 32768
                     ranNum1 = ran / 2 ^ 15
                     ranP = ranNum1 * PI
                     seed = ran
-                    lomg = PI * df1 * i
+                    lomg = PI * df1 * (i - 1)
                     If spc(i) <> 0 Then
-                        serN = serN + Sqrt(2 * df1 * spc(i)) *
+                        serN = serN + Sqrt(2 * df1 * spc(i) / numD) *
                         Math.Cos(wb * Math.Cos(NUM(ii)) +
                         asw * Math.Sin(NUM(ii)) - lomg * time + ranP)
                     End If
@@ -917,8 +917,8 @@ ppp:
 
     End Class
     ''' <summary>
-    ''' This loop never ends. Each further click starts another loop sharing g, pen, i, j, x and y;
-    ''' they interleave only at the Await, after each has finished its frame.
+    ''' This loop runs until the next click starts another; the earlier loop ends at its Await,
+    ''' after it has finished its frame.
     ''' </summary>
     Private Async Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim H As Double
@@ -998,6 +998,8 @@ ppp:
 
 
         TTT = 0
+        animation += 1
+        Dim thisAnimation As Integer = animation
         ' Sixteen frames per significant period; TTT is the time passed to the spectrum routines.
         i_Ste = Cyc / 16
         Do
@@ -1025,7 +1027,7 @@ ppp:
 
 
                     Xe = -xx * SinTheta + yy * CosTheta
-                    Ye = -xx * CosTheta * SinPhi - yy * SinTheta * CosPhi + retZ * SinPhi
+                    Ye = -xx * CosTheta * CosPhi - yy * SinTheta * CosPhi + retZ * SinPhi
                     Ze = -xx * CosTheta * SinPhi - yy * SinTheta * SinPhi - retZ * CosPhi + LeeV
 
                     Sx = Sx0 + LssV * Xe / Ze
@@ -1176,6 +1178,7 @@ ppp:
             ' The Await returns control to the message loop so the form repaints and takes input;
             ' each frame stays visible for 0.5 s.
             Await Task.Delay(500)
+            If thisAnimation <> animation Then Exit Do
             ' This clears to SystemColors.Control, not to the picture box's ButtonHighlight
             ' background.
             g.Clear(SystemColors.Control)

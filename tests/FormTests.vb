@@ -141,6 +141,18 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub StaticDisplayFromOverheadShowsTheGridFromAbove()
+        OnUiThread(
+            Sub(f)
+                TypeSeaState(f)
+                f.Thetaa.Text = "0"
+                f.Phii.Text = "0"
+                f.Button1.PerformClick()
+                Assert.True(BluePixels(f).Select(Function(p) p.Y).Distinct().Count() > 200)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StaticDisplayWithAViewPastTheLeftEdgeDraws()
         OnUiThread(
             Sub(f)

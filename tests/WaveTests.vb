@@ -18,7 +18,7 @@ Public Class WaveTests
         Dim w As New Muti3D.Form1.Wave
         Dim rows As New List(Of String)
         For spec = 1 To 3
-            Dim row As New List(Of Integer)
+            Dim row As New List(Of Double)
             For x = -60 To 60 Step 6
                 If spec = 1 Then w.JONSWAP(10, x, 0, 0, 2, 8, 64, 20, 25, 90)
                 If spec = 2 Then w.BMO(10, x, 0, 0, 2, 8, 64, 20, 25, 90)
@@ -29,6 +29,47 @@ Public Class WaveTests
             rows.Add(String.Join(",", row))
         Next
         Assert.Equal(3, rows.Distinct().Count())
+    End Sub
+
+    <Theory>
+    <InlineData(1)>
+    <InlineData(2)>
+    <InlineData(3)>
+    Public Sub SeaVarianceMatchesTheSignificantHeight(spec As Integer)
+        ' A sea of H1/3 = 1 m has a variance near H²/16, and its elevations are not rounded off.
+        Dim w As New Muti3D.Form1.Wave
+        Dim z As New List(Of Double)
+        For x = -300 To 300 Step 20
+            For y = -300 To 300 Step 20
+                If spec = 1 Then w.JONSWAP(10, x, y, 0, 1, 8, 64, 20, 25, 90)
+                If spec = 2 Then w.BMO(10, x, y, 0, 1, 8, 64, 20, 25, 90)
+                If spec = 3 Then w.BMS(10, x, y, 0, 1, 8, 64, 20, 25, 90)
+                z.Add(w.retZ)
+            Next
+        Next
+        Dim mean = z.Average()
+        Assert.InRange(z.Average(Function(v) (v - mean) ^ 2) * 16, 0.9, 1.3)
+        Assert.True(z.Distinct().Count() > z.Count / 2)
+    End Sub
+
+    <Fact>
+    Public Sub SynthesisTakesEachBinsWavenumberFromItsFrequency()
+        ' After the sum, k belongs to the last bin, frequency df1·(nspec-1) with df1 = 0.95/nspec.
+        Dim w As New Muti3D.Form1.Wave
+        w.BMO(10, 0, 0, 0, 2, 8, 64, 20, 25, 90)
+        Dim omega = 2 * Math.PI * 0.95 / 64 * 63
+        Assert.Equal(omega * omega, 9.8 * w.k * Math.Tanh(w.k * 10), omega * omega * 0.0001)
+    End Sub
+
+    <Fact>
+    Public Sub TurningTheMainDirectionAQuarterTurnsTheSea()
+        Dim w As New Muti3D.Form1.Wave
+        For Each p In {New Point(7, 0), New Point(0, 11), New Point(-23, 40), New Point(50, -31)}
+            w.BMS(10, p.X, p.Y, 0, 2, 8, 64, 20, 25, 180)
+            Dim turned = w.retZ
+            w.BMS(10, p.Y, -p.X, 0, 2, 8, 64, 20, 25, 90)
+            Assert.Equal(w.retZ, turned, 9)
+        Next
     End Sub
 
 End Class
