@@ -417,11 +417,9 @@ Public Class Form1
             Dim df_s As Double = 1.0 / main_s
             Dim df_e As Double = 1.0 / main_e
             Dim df1 As Double
-            Dim df2 As Double
             ' With nspec = 64, df1 = 0.95/64 ≈ 0.0148, so bin frequencies df1·(i-1) run from 0 to
             ' about 0.94.
             df1 = (df_s - df_e) / nspec
-            df2 = (main_e - main_s) / nspec
             Dim PI As Double = 2 * Math.PI
             Dim Idum As Integer = 13
             Dim Pai As Double = Math.PI
@@ -627,9 +625,7 @@ ppp:
             Dim df_s As Double = 1.0 / main_s
             Dim df_e As Double = 1.0 / main_e
             Dim df1 As Double
-            Dim df2 As Double
             df1 = (df_s - df_e) / nspec
-            df2 = (main_e - main_s) / nspec
             Dim PI As Double = 2 * Math.PI
             Dim Idum As Integer = 13
             Dim Pai As Double = Math.PI
@@ -787,9 +783,7 @@ ppp:
             Dim df_s As Double = 1.0 / main_s
             Dim df_e As Double = 1.0 / main_e
             Dim df1 As Double
-            Dim df2 As Double
             df1 = (df_s - df_e) / nspec
-            df2 = (main_e - main_s) / nspec
             Dim Pai As Double = Math.PI
             Dim PI As Double = 2 * Math.PI
             Dim PR As Double = Pai / 2

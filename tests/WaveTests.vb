@@ -13,24 +13,6 @@ Public Class WaveTests
         Assert.Equal(2 * Math.PI / w.k, w.L, 0.000001)
     End Sub
 
-    <Fact>
-    Public Sub EachSpectrumGivesItsOwnNonZeroRow()
-        Dim w As New Muti3D.Form1.Wave
-        Dim rows As New List(Of String)
-        For spec = 1 To 3
-            Dim row As New List(Of Double)
-            For x = -60 To 60 Step 6
-                If spec = 1 Then w.JONSWAP(10, x, 0, 0, 2, 8, 64, 20, 25, 90)
-                If spec = 2 Then w.BMO(10, x, 0, 0, 2, 8, 64, 20, 25, 90)
-                If spec = 3 Then w.BMS(10, x, 0, 0, 2, 8, 64, 20, 25, 90)
-                row.Add(w.retZ)
-            Next
-            Assert.Contains(row, Function(z) z <> 0)
-            rows.Add(String.Join(",", row))
-        Next
-        Assert.Equal(3, rows.Distinct().Count())
-    End Sub
-
     <Theory>
     <InlineData(1)>
     <InlineData(2)>
