@@ -26,7 +26,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim H As Double
         Dim Xnum, Ynum As Integer
         Dim LeeV, LssV As Integer
