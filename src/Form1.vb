@@ -7,9 +7,8 @@ Public Class Form1
 
     Dim pen As New System.Drawing.Pen(System.Drawing.Color.Blue)
     Dim g As Graphics
-    Dim x, y, z As Double
+    Dim x, y As Double
     Dim Xe, Ye, Ze As Double
-    Dim a, b, c, d As Double
     Dim xx, yy As Double
     Dim Sx0, Sy0, Sx, Sy As Integer
     Dim i, j As Integer
@@ -27,7 +26,6 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim H As Double
         Dim Xnum, Ynum As Integer
         Dim LeeV, LssV As Integer
         Dim ThetaV, PhiV As Double
@@ -37,7 +35,6 @@ Public Class Form1
         Dim maxSV As Double
         Dim DnumV As Integer
         '以上可變動參數--------------------------------------
-        Dim h1, h2, T, fn As Double
         Dim depthV, Cyc, Hei As Double
         Dim Lp As Integer
 
@@ -60,15 +57,6 @@ Public Class Form1
         Lp = Integer.Parse(Numf.Text)
         '----以上讀入變數----
         Dim Waven As New Wave
-        ' The form reads k, L, C and Cg right after this call, before any spectrum routine
-        ' replaces them.
-        Waven.Newton(depthV, Cyc)
-        fn = Cyc / 64
-        h1 = Waven.k
-        h2 = Waven.L
-        T = Waven.C
-        H = Waven.Cg
-        '以上Call程序--
         ThetaV = PI * ThetaV / 180
         PhiV = PI * PhiV / 180
 
@@ -915,7 +903,6 @@ ppp:
     ''' after it has finished its frame.
     ''' </summary>
     Private Async Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        Dim H As Double
         Dim Xnum, Ynum As Integer
         Dim LeeV, LssV As Integer
         Dim ThetaV, PhiV As Double
@@ -925,7 +912,6 @@ ppp:
         Dim maxSV As Double
         Dim DnumV As Integer
         '以上可變動參數--------------------------------------
-        Dim h1, h2, T, fn As Double
         Dim depthV, Cyc, Hei As Double
         Dim Lp As Integer
 
@@ -948,13 +934,6 @@ ppp:
         Lp = Integer.Parse(Numf.Text)
         '----以上讀入變數----
         Dim Waven As New Wave
-        Waven.Newton(depthV, Cyc)
-        fn = Cyc / 64
-        h1 = Waven.k
-        h2 = Waven.L
-        T = Waven.C
-        H = Waven.Cg
-        '以上Call程序--
         ThetaV = PI * ThetaV / 180
         PhiV = PI * PhiV / 180
 
