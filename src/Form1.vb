@@ -26,35 +26,35 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim Xnum, Ynum As Integer
+        Dim XdisV, YdisV As Integer
         Dim LeeV, LssV As Integer
         Dim ThetaV, PhiV As Double
         Dim WtypeV As Double
         Dim spec As Double
-        Dim tyh2 As Double
+        Dim DirectionV As Double
         Dim maxSV As Double
         Dim DnumV As Integer
         '以上可變動參數--------------------------------------
         Dim depthV, Cyc, Hei As Double
-        Dim Lp As Integer
+        Dim NumfV As Integer
 
 
-        Xnum = Integer.Parse(Xdis.Text)
-        Ynum = Integer.Parse(Ydis.Text)
+        XdisV = Integer.Parse(Xdis.Text)
+        YdisV = Integer.Parse(Ydis.Text)
         LeeV = Integer.Parse(Lee.Text)
         LssV = Integer.Parse(Lss.Text)
         ThetaV = Double.Parse(Thetaa.Text)
         PhiV = Double.Parse(Phii.Text)
         WtypeV = Double.Parse(Wtype.Text)
         spec = Double.Parse(spectrum.Text)
-        tyh2 = Double.Parse(Direction.Text)
+        DirectionV = Double.Parse(Direction.Text)
         maxSV = Double.Parse(maxS.Text)
         DnumV = Integer.Parse(Dnum.Text)
 
         depthV = Double.Parse(Depth.Text)
         Cyc = Double.Parse(Period.Text)
         Hei = Double.Parse(Height.Text)
-        Lp = Integer.Parse(Numf.Text)
+        NumfV = Integer.Parse(Numf.Text)
         '----以上讀入變數----
         Dim Waven As New Wave
         ThetaV = PI * ThetaV / 180
@@ -62,24 +62,25 @@ Public Class Form1
 
         '------------------------------------------------------
         Dim NY, NX As Integer
-        Dim Yyy As Integer
+        Dim yWave As Integer
         Dim dv, dvv As Double
-        Dim daa, dbb, xxx As Integer
+        Dim iMax, jMax, xWave As Integer
         NY = PictureBox1.Height
         NX = PictureBox1.Width
         dv = 0.2
         dvv = 5
-        ' Integer assignment rounds: 636/10 = 63.6 gives daa = 64, and 391/10 gives dbb = 39. Xnum
-        ' and Ynum must be positive; zero makes the quotient infinite and its conversion throws.
-        daa = NX / Xnum
-        dbb = NY / Ynum
-        Dim XA(daa + 1, dbb + 2) As Integer
-        Dim YA(daa + 1, dbb + 2) As Integer
-        Dim S((2 * daa + 1) * (2 * dbb + 1)) As Integer
-        Dim T2((2 * daa + 1) * (2 * dbb + 1)) As Integer
+        ' Integer assignment rounds: 636/10 = 63.6 gives iMax = 64, and 391/10 gives jMax = 39.
+        ' XdisV and YdisV must be positive; zero makes the quotient infinite and its conversion
+        ' throws.
+        iMax = NX / XdisV
+        jMax = NY / YdisV
+        Dim XA(iMax + 1, jMax + 2) As Integer
+        Dim YA(iMax + 1, jMax + 2) As Integer
+        Dim S((2 * iMax + 1) * (2 * jMax + 1)) As Integer
+        Dim T2((2 * iMax + 1) * (2 * jMax + 1)) As Integer
         Dim X1, X2, Y1, Y2 As Integer
         ' The static view is the surface at time zero.
-        Dim Theta As Double = 0
+        Dim time As Double = 0
         Sx0 = CInt(PictureBox1.Width / 2)
         Sy0 = CInt(PictureBox1.Height / 2)
         SinTheta = Sin(ThetaV)
@@ -93,26 +94,26 @@ Public Class Form1
 
         Dim Sw1, Sw2 As Integer
         '--------------------------------------------
-        For Sw1 = 0 To NX Step Xnum
-            i = 1 + Sw1 / Xnum
+        For Sw1 = 0 To NX Step XdisV
+            i = 1 + Sw1 / XdisV
             x = NX / 2 - Sw1
             ' dv = 0.2 maps pixel offsets to wave coordinates; the column at Sw1 = 0 has x = 318
-            ' and xxx = 64.
-            xxx = x * dv
+            ' and xWave = 64.
+            xWave = x * dv
 
             ' Every pixel row is visited, and several rows round to the same j; XA and YA keep the
             ' last one. Each row costs a full spectrum evaluation, so the defaults run 64 columns
             ' × 392 rows.
             For Sw2 = 0 To NY
-                j = 1 + Sw2 / Ynum
+                j = 1 + Sw2 / YdisV
                 y = NY / 2 - Sw2
-                Yyy = y * dv
+                yWave = y * dv
 
                 ' spec must be 1, 2 or 3. Any other value skips the call, and Waven.retZ keeps its
                 ' previous value, which is 0 before the first call.
-                If spec = 1 Then Waven.JONSWAP(depthV, xxx, Yyy, Theta, Hei, Cyc, Lp, DnumV, maxSV, tyh2)
-                If spec = 2 Then Waven.BMO(depthV, xxx, Yyy, Theta, Hei, Cyc, Lp, DnumV, maxSV, tyh2)
-                If spec = 3 Then Waven.BMS(depthV, xxx, Yyy, Theta, Hei, Cyc, Lp, DnumV, maxSV, tyh2)
+                If spec = 1 Then Waven.JONSWAP(depthV, xWave, yWave, time, Hei, Cyc, NumfV, DnumV, maxSV, DirectionV)
+                If spec = 2 Then Waven.BMO(depthV, xWave, yWave, time, Hei, Cyc, NumfV, DnumV, maxSV, DirectionV)
+                If spec = 3 Then Waven.BMS(depthV, xWave, yWave, time, Hei, Cyc, NumfV, DnumV, maxSV, DirectionV)
 
                 '------------- z----------------
                 '------------- x----------------
@@ -142,12 +143,12 @@ Public Class Form1
             Next
         Next
         pen.Color = System.Drawing.Color.Blue
-        ' The frame is drawn first: rows j = dbb and j = 1, then columns i = daa and i = 1.
-        For i = 1 To daa - 1
-            X1 = XA(i, dbb)
-            Y1 = YA(i, dbb)
-            X2 = XA(i + 1, dbb)
-            Y2 = YA(i + 1, dbb)
+        ' The frame is drawn first: rows j = jMax and j = 1, then columns i = iMax and i = 1.
+        For i = 1 To iMax - 1
+            X1 = XA(i, jMax)
+            Y1 = YA(i, jMax)
+            X2 = XA(i + 1, jMax)
+            Y2 = YA(i + 1, jMax)
             g.DrawLine(pen, X1, Y1, X2, Y2)
 
             X1 = XA(i, 1)
@@ -157,11 +158,11 @@ Public Class Form1
             g.DrawLine(pen, X1, Y1, X2, Y2)
 
         Next
-        For j = 1 To dbb - 1
-            X1 = XA(daa, j)
-            Y1 = YA(daa, j)
-            X2 = XA(daa, j + 1)
-            Y2 = YA(daa, j + 1)
+        For j = 1 To jMax - 1
+            X1 = XA(iMax, j)
+            Y1 = YA(iMax, j)
+            X2 = XA(iMax, j + 1)
+            Y2 = YA(iMax, j + 1)
             g.DrawLine(pen, X1, Y1, X2, Y2)
 
             X1 = XA(1, j)
@@ -173,7 +174,7 @@ Public Class Form1
 
         '-------------------------波峰-------------------------------
         '計算波浪極值
-        For i = 0 To daa * dbb
+        For i = 0 To iMax * jMax
             S(i) = 0
             T2(i) = PictureBox1.Height
         Next
@@ -184,8 +185,8 @@ Public Class Form1
 
         ' 1 draws segments along j at fixed i, 2 draws along i at fixed j, and 3 draws both.
         If WtypeV = 1 Then
-            For i = 1 To daa
-                For j = 1 To dbb - 1
+            For i = 1 To iMax
+                For j = 1 To jMax - 1
 
                     X1 = XA(i, j)
                     Y1 = YA(i, j)
@@ -206,8 +207,8 @@ Public Class Form1
 
         '----------------------------------------------------------
         If WtypeV = 2 Then
-            For j = 1 To dbb
-                For i = 1 To daa - 1
+            For j = 1 To jMax
+                For i = 1 To iMax - 1
 
                     X1 = XA(i, j)
                     Y1 = YA(i, j)
@@ -224,8 +225,8 @@ Public Class Form1
 
         ''-------------------------網格---
         If WtypeV = 3 Then
-            For i = 1 To daa
-                For j = 1 To dbb - 1
+            For i = 1 To iMax
+                For j = 1 To jMax - 1
 
                     X1 = XA(i, j)
                     Y1 = YA(i, j)
@@ -243,8 +244,8 @@ Public Class Form1
                 Next
             Next
 
-            For j = 1 To dbb
-                For i = 1 To daa - 1
+            For j = 1 To jMax
+                For i = 1 To iMax - 1
 
                     X1 = XA(i, j)
                     Y1 = YA(i, j)
@@ -903,35 +904,35 @@ ppp:
     ''' after it has finished its frame.
     ''' </summary>
     Private Async Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        Dim Xnum, Ynum As Integer
+        Dim XdisV, YdisV As Integer
         Dim LeeV, LssV As Integer
         Dim ThetaV, PhiV As Double
         Dim WtypeV As Double
         Dim spec As Double
-        Dim tyh2 As Double
+        Dim DirectionV As Double
         Dim maxSV As Double
         Dim DnumV As Integer
         '以上可變動參數--------------------------------------
         Dim depthV, Cyc, Hei As Double
-        Dim Lp As Integer
+        Dim NumfV As Integer
 
 
-        Xnum = Integer.Parse(Xdis.Text)
-        Ynum = Integer.Parse(Ydis.Text)
+        XdisV = Integer.Parse(Xdis.Text)
+        YdisV = Integer.Parse(Ydis.Text)
         LeeV = Integer.Parse(Lee.Text)
         LssV = Integer.Parse(Lss.Text)
         ThetaV = Double.Parse(Thetaa.Text)
         PhiV = Double.Parse(Phii.Text)
         WtypeV = Double.Parse(Wtype.Text)
         spec = Double.Parse(spectrum.Text)
-        tyh2 = Double.Parse(Direction.Text)
+        DirectionV = Double.Parse(Direction.Text)
         maxSV = Double.Parse(maxS.Text)
         DnumV = Integer.Parse(Dnum.Text)
 
         depthV = Double.Parse(Depth.Text)
         Cyc = Double.Parse(Period.Text)
         Hei = Double.Parse(Height.Text)
-        Lp = Integer.Parse(Numf.Text)
+        NumfV = Integer.Parse(Numf.Text)
         '----以上讀入變數----
         Dim Waven As New Wave
         ThetaV = PI * ThetaV / 180
@@ -939,19 +940,19 @@ ppp:
 
         '------------------------------------------------------
         Dim NY, NX As Integer
-        Dim Yyy As Integer
+        Dim yWave As Integer
         Dim dv, dvv As Double
-        Dim daa, dbb, xxx As Integer
+        Dim iMax, jMax, xWave As Integer
         NY = PictureBox1.Height
         NX = PictureBox1.Width
         dv = 0.2
         dvv = 5
-        daa = NX / Xnum
-        dbb = NY / Ynum
-        Dim XA(daa + 1, dbb + 2) As Integer
-        Dim YA(daa + 1, dbb + 2) As Integer
-        Dim S((2 * daa + 1) * (2 * dbb + 1)) As Integer
-        Dim T2((2 * daa + 1) * (2 * dbb + 1)) As Integer
+        iMax = NX / XdisV
+        jMax = NY / YdisV
+        Dim XA(iMax + 1, jMax + 2) As Integer
+        Dim YA(iMax + 1, jMax + 2) As Integer
+        Dim S((2 * iMax + 1) * (2 * jMax + 1)) As Integer
+        Dim T2((2 * iMax + 1) * (2 * jMax + 1)) As Integer
         Dim X1, X2, Y1, Y2 As Integer
         Sx0 = CInt(PictureBox1.Width / 2)
         Sy0 = CInt(PictureBox1.Height / 2)
@@ -965,31 +966,32 @@ ppp:
         '-----------------------------------------------------------
 
         Dim Sw1, Sw2 As Integer
-        Dim TTT As Double
-        Dim i_Ste As Double
+        Dim time As Double
+        Dim timeStep As Double
         Dim ii As Integer
 
 
-        TTT = 0
+        time = 0
         animation += 1
         Dim thisAnimation As Integer = animation
-        ' Sixteen frames per significant period; TTT is the time passed to the spectrum routines.
-        i_Ste = Cyc / 16
+        ' Sixteen frames per significant period; each frame passes a time timeStep later to the
+        ' spectrum routines.
+        timeStep = Cyc / 16
         Do
             '--------------------------------------------
-            For Sw1 = 0 To NX Step Xnum
-                i = 1 + Sw1 / Xnum
+            For Sw1 = 0 To NX Step XdisV
+                i = 1 + Sw1 / XdisV
                 x = NX / 2 - Sw1
-                xxx = x * dv
+                xWave = x * dv
 
                 For Sw2 = 0 To NY
-                    j = 1 + Sw2 / Ynum
+                    j = 1 + Sw2 / YdisV
                     y = NY / 2 - Sw2
-                    Yyy = y * dv
+                    yWave = y * dv
 
-                    If spec = 1 Then Waven.JONSWAP(depthV, xxx, Yyy, TTT, Hei, Cyc, Lp, DnumV, maxSV, tyh2)
-                    If spec = 2 Then Waven.BMO(depthV, xxx, Yyy, TTT, Hei, Cyc, Lp, DnumV, maxSV, tyh2)
-                    If spec = 3 Then Waven.BMS(depthV, xxx, Yyy, TTT, Hei, Cyc, Lp, DnumV, maxSV, tyh2)
+                    If spec = 1 Then Waven.JONSWAP(depthV, xWave, yWave, time, Hei, Cyc, NumfV, DnumV, maxSV, DirectionV)
+                    If spec = 2 Then Waven.BMO(depthV, xWave, yWave, time, Hei, Cyc, NumfV, DnumV, maxSV, DirectionV)
+                    If spec = 3 Then Waven.BMS(depthV, xWave, yWave, time, Hei, Cyc, NumfV, DnumV, maxSV, DirectionV)
 
                     '------------- z----------------
                     '------------- x----------------
@@ -1013,11 +1015,11 @@ ppp:
                 Next
             Next
             pen.Color = System.Drawing.Color.Blue
-            For i = 1 To daa - 1
-                X1 = XA(i, dbb)
-                Y1 = YA(i, dbb)
-                X2 = XA(i + 1, dbb)
-                Y2 = YA(i + 1, dbb)
+            For i = 1 To iMax - 1
+                X1 = XA(i, jMax)
+                Y1 = YA(i, jMax)
+                X2 = XA(i + 1, jMax)
+                Y2 = YA(i + 1, jMax)
                 g.DrawLine(pen, X1, Y1, X2, Y2)
 
                 X1 = XA(i, 1)
@@ -1027,11 +1029,11 @@ ppp:
                 g.DrawLine(pen, X1, Y1, X2, Y2)
 
             Next
-            For j = 1 To dbb - 1
-                X1 = XA(daa, j)
-                Y1 = YA(daa, j)
-                X2 = XA(daa, j + 1)
-                Y2 = YA(daa, j + 1)
+            For j = 1 To jMax - 1
+                X1 = XA(iMax, j)
+                Y1 = YA(iMax, j)
+                X2 = XA(iMax, j + 1)
+                Y2 = YA(iMax, j + 1)
                 g.DrawLine(pen, X1, Y1, X2, Y2)
 
                 X1 = XA(1, j)
@@ -1043,7 +1045,7 @@ ppp:
 
             '-------------------------波峰-------------------------------
             '計算波浪極值
-            For i = 0 To daa * dbb
+            For i = 0 To iMax * jMax
                 S(i) = 0
                 T2(i) = PictureBox1.Height
             Next
@@ -1053,8 +1055,8 @@ ppp:
             pen.Color = System.Drawing.Color.Blue
 
             If WtypeV = 1 Then
-                For i = 1 To daa
-                    For j = 1 To dbb - 1
+                For i = 1 To iMax
+                    For j = 1 To jMax - 1
 
                         X1 = XA(i, j)
                         Y1 = YA(i, j)
@@ -1073,8 +1075,8 @@ ppp:
 
             '----------------------------------------------------------
             If WtypeV = 2 Then
-                For j = 1 To dbb
-                    For i = 1 To daa - 1
+                For j = 1 To jMax
+                    For i = 1 To iMax - 1
 
                         X1 = XA(i, j)
                         Y1 = YA(i, j)
@@ -1091,8 +1093,8 @@ ppp:
 
             ''-------------------------網格---
             If WtypeV = 3 Then
-                For i = 1 To daa
-                    For j = 1 To dbb - 1
+                For i = 1 To iMax
+                    For j = 1 To jMax - 1
 
                         X1 = XA(i, j)
                         Y1 = YA(i, j)
@@ -1110,8 +1112,8 @@ ppp:
                     Next
                 Next
 
-                For j = 1 To dbb
-                    For i = 1 To daa - 1
+                For j = 1 To jMax
+                    For i = 1 To iMax - 1
 
                         X1 = XA(i, j)
                         Y1 = YA(i, j)
@@ -1155,7 +1157,7 @@ ppp:
             ' This clears to SystemColors.Control, not to the picture box's ButtonHighlight
             ' background.
             g.Clear(SystemColors.Control)
-            TTT = TTT + i_Ste
+            time = time + timeStep
         Loop
     End Sub
 End Class
