@@ -387,19 +387,19 @@ Public Class Form1
                     ByVal T13 As Double, ByVal nspec As Integer, ByVal numD As Integer, ByVal Smax As Double, ByVal mainD As Double)
             Dim dirSign As Double
             Dim spc(4096) As Double
-            Dim NUM(60) As Double
+            Dim angle(60) As Double
             Dim i As Integer
             Dim ii As Integer
-            Dim omg As Double
-            Dim wb As Double
-            Dim asw As Double
+            Dim period As Double
+            Dim kx As Double
+            Dim ky As Double
             Dim ranNum1 As Double
             Dim ranP As Double
             Dim Theta As Double
             Dim serN As Double
             Dim ran As Integer
             Dim ranNum2 As Double
-            Dim lomg As Double
+            Dim omega As Double
             Dim wid As Double
             Dim main_s As Double = 1
             Dim main_e As Double = 20
@@ -409,23 +409,22 @@ Public Class Form1
             ' With nspec = 64, df1 = 0.95/64 ≈ 0.0148, so bin frequencies df1·(i-1) run from 0 to
             ' about 0.94.
             df1 = (df_s - df_e) / nspec
-            Dim PI As Double = 2 * Math.PI
+            Dim pi2 As Double = 2 * Math.PI
             Dim Idum As Integer = 13
-            Dim Pai As Double = Math.PI
-            Dim PR As Double = Pai / 2
+            Dim halfPi As Double = PI / 2
             Dim Ndum As Integer = 13
             Dim seed As Integer
             Dim Iww As Integer
             Dim Num2 As Integer
             Dim Numw As Integer
             Dim Num1 As Integer
-            Dim XXX As Integer
+            Dim n As Integer
             Dim co As Double
             Dim c1 As Double
             Dim c2 As Double
             Dim Thetaa As Double
             Dim pfi As Double
-            Dim ObliqueD As Double = mainD / 180 * Pai
+            Dim ObliqueD As Double = mainD / 180 * PI
 
             '以下foF(w,f)波譜形式.波向函數-----------------------------------------------------------------
             gamma = 3.3
@@ -474,9 +473,9 @@ Public Class Form1
             Loop While Num2 > 0
             ' co is the area of cos^(2·Iww) over a half circle; for Iww = 3 it is π·15/48 ≈ 0.98.
             ' ranP scales a uniform draw onto this area.
-            co = (Pai * Numw) / Num1
+            co = (PI * Numw) / Num1
             seed = Ndum
-            ' numD must not exceed 60, the upper bound of NUM.
+            ' numD must not exceed 60, the upper bound of angle.
             For ii = 1 To numD
                 Do
                     ' Linear congruential step modulo 2^15; 12869 times the largest seed, 32767,
@@ -487,7 +486,7 @@ Public Class Form1
                     seed = ran
                     ranP = ranNum2 * co
                     Theta = 0.0
-                    pfi = Pai
+                    pfi = PI
                     ' Bisection on [0, π] for the angle whose cumulative area equals ranP, which
                     ' samples a direction from the spreading function. The bracket halves each
                     ' pass and the loop stops once its width is below π/360; that takes ten
@@ -497,15 +496,15 @@ Public Class Form1
                         wid = pfi - Theta
 
                         c1 = Thetaa
-                        c2 = Thetaa - PR
-                        For XXX = 1 To Iww
+                        c2 = Thetaa - halfPi
+                        For n = 1 To Iww
                             ' This is the reduction formula: each pass raises the cosine power by
                             ' two, and the term at -π/2 vanishes because the cosine there is zero.
                             ' After the loop, c1 is the area under cos^(2·Iww) from -π/2 to
                             ' Thetaa - π/2, the same power as co.
-                            c1 = (Math.Sin(c2) * (Math.Cos(c2) ^ (2 * XXX - 1)) +
-                            ((2 * (XXX) - 1) * (c1))) / (2 * (XXX))
-                        Next 'NEXT XXX
+                            c1 = (Math.Sin(c2) * (Math.Cos(c2) ^ (2 * n - 1)) +
+                            ((2 * (n) - 1) * (c1))) / (2 * (n))
+                        Next 'NEXT n
                         c1 = c1 - ranP
                         If c1 = 0.0 Then
                             Exit Do
@@ -520,16 +519,16 @@ Public Class Form1
                             End If
                         End If
 
-                    Loop While wid >= Pai / 360
+                    Loop While wid >= PI / 360
                     ' With mainD = 90, ObliqueD is π/2 and the shift is zero.
                     If mainD <> 0 Then
-                        Thetaa -= PR - ObliqueD
+                        Thetaa -= halfPi - ObliqueD
                     End If
-                    If dirSign > 0 And (Thetaa <= ObliqueD - PR Or Thetaa >= Pai) Or dirSign < 0 And (Thetaa <= 0.0 Or Thetaa >= PR + ObliqueD) Then
+                    If dirSign > 0 And (Thetaa <= ObliqueD - halfPi Or Thetaa >= PI) Or dirSign < 0 And (Thetaa <= 0.0 Or Thetaa >= halfPi + ObliqueD) Then
                         GoTo aa
                     End If
 
-                    NUM(ii) = Thetaa - PR - Pai
+                    angle(ii) = Thetaa - halfPi - PI
                     GoTo ppp
 aa:
                 Loop
@@ -544,24 +543,24 @@ ppp:
             ' neighbouring points and successive frames on one coherent surface.
             seed = Idum
             For i = 1 To nspec
-                omg = 1 / (df1 * (i - 1))
-                ' omg is the period of this bin's frequency df1·(i-1). Newton overwrites k, L, C
-                ' and Cg, so wb and asw must follow it to use this bin's k; bin 1 (f = 0) gets NaN,
+                period = 1 / (df1 * (i - 1))
+                ' This is the period of the bin's frequency df1·(i-1). Newton overwrites k, L, C and
+                ' Cg, so kx and ky must follow it to use this bin's k; bin 1 (f = 0) gets NaN,
                 ' which its zero energy leaves unused. After the loop those fields describe the
                 ' last bin, whose period is 1/(df1·(nspec-1)) ≈ 1.07 s for nspec = 64, not the
                 ' input period.
-                Newton(d, omg)
+                Newton(d, period)
 
-                wb = k * x
-                asw = k * y
+                kx = k * x
+                ky = k * y
 
                 For ii = 1 To numD
 
                     ran = (12869 * seed + 6925) Mod 32768
                     ranNum1 = ran / 2 ^ 15
-                    ranP = ranNum1 * PI
+                    ranP = ranNum1 * pi2
                     seed = ran
-                    lomg = PI * df1 * (i - 1)
+                    omega = pi2 * df1 * (i - 1)
                     If spc(i) <> 0 Then
 
                         ' Each of the numD directions adds a component of amplitude
@@ -569,8 +568,8 @@ ppp:
                         ' energy. Bins with zero energy are skipped but still draw a random
                         ' number, so the phase sequence does not depend on the spectrum.
                         serN = serN + Sqrt(2 * df1 * spc(i) / numD) *
-                            Math.Cos(wb * Math.Cos(NUM(ii)) +
-                            asw * Math.Sin(NUM(ii)) - lomg * time + ranP)
+                            Math.Cos(kx * Math.Cos(angle(ii)) +
+                            ky * Math.Sin(angle(ii)) - omega * time + ranP)
                     End If
                 Next
             Next
@@ -592,22 +591,22 @@ ppp:
              ByVal T13 As Double, ByVal nspec As Integer, ByVal numD As Integer, ByVal Smax As Double, ByVal mainD As Double)
             Dim dirSign As Double
             Dim spc(4096) As Double
-            Dim NUM(60) As Double
+            Dim angle(60) As Double
             Dim i As Integer
             Dim ii As Integer
             Dim f As Double
             Dim f1 As Double
             Dim f2 As Double
-            Dim omg As Double
-            Dim wb As Double
-            Dim asw As Double
+            Dim period As Double
+            Dim kx As Double
+            Dim ky As Double
             Dim ranNum1 As Double
             Dim ranP As Double
             Dim Theta As Double
             Dim serN As Double
             Dim ran As Integer
             Dim ranNum2 As Double
-            Dim lomg As Double
+            Dim omega As Double
             Dim wid As Double
             Dim main_s As Double = 1
             Dim main_e As Double = 20
@@ -615,23 +614,22 @@ ppp:
             Dim df_e As Double = 1.0 / main_e
             Dim df1 As Double
             df1 = (df_s - df_e) / nspec
-            Dim PI As Double = 2 * Math.PI
+            Dim pi2 As Double = 2 * Math.PI
             Dim Idum As Integer = 13
-            Dim Pai As Double = Math.PI
-            Dim PR As Double = Pai / 2
+            Dim halfPi As Double = PI / 2
             Dim Ndum As Integer = 13
             Dim seed As Integer
             Dim Iww As Integer
             Dim Num2 As Integer
             Dim Numw As Integer
             Dim Num1 As Integer
-            Dim XXX As Integer
+            Dim n As Integer
             Dim co As Double
             Dim c1 As Double
             Dim c2 As Double
             Dim Thetaa As Double
             Dim pfi As Double
-            Dim ObliqueD As Double = mainD / 180 * Pai
+            Dim ObliqueD As Double = mainD / 180 * PI
 
             '以下
             Dim cHs As Double = 0.257 * H13 ^ 2
@@ -663,7 +661,7 @@ ppp:
                 Numw = Numw * (Num2 - 1)
                 Num2 = Num2 - 2
             Loop While Num2 > 0
-            co = (Pai * Numw) / Num1
+            co = (PI * Numw) / Num1
             seed = Ndum
             For ii = 1 To numD
                 Do
@@ -672,17 +670,17 @@ ppp:
                     seed = ran
                     ranP = ranNum2 * co
                     Theta = 0.0
-                    pfi = Pai
+                    pfi = PI
                     Do
                         Thetaa = (Theta + pfi) / 2.0
                         wid = pfi - Theta
 
                         c1 = Thetaa
-                        c2 = Thetaa - PR
-                        For XXX = 1 To Iww
-                            c1 = (Math.Sin(c2) * (Math.Cos(c2) ^ (2 * XXX - 1)) +
-                            ((2 * (XXX) - 1) * (c1))) / (2 * (XXX))
-                        Next 'NEXT XXX
+                        c2 = Thetaa - halfPi
+                        For n = 1 To Iww
+                            c1 = (Math.Sin(c2) * (Math.Cos(c2) ^ (2 * n - 1)) +
+                            ((2 * (n) - 1) * (c1))) / (2 * (n))
+                        Next 'NEXT n
                         c1 = c1 - ranP
                         If c1 = 0.0 Then
                             Exit Do
@@ -699,16 +697,16 @@ ppp:
                             End If
                         End If
 
-                    Loop While wid >= Pai / 360
+                    Loop While wid >= PI / 360
                     If mainD <> 0 Then
-                        Thetaa -= PR - ObliqueD
+                        Thetaa -= halfPi - ObliqueD
                     End If
-                    If dirSign > 0 And (Thetaa <= ObliqueD - PR Or Thetaa >= Pai) Or dirSign < 0 And (Thetaa <= 0.0 Or Thetaa >= PR + ObliqueD) Then
+                    If dirSign > 0 And (Thetaa <= ObliqueD - halfPi Or Thetaa >= PI) Or dirSign < 0 And (Thetaa <= 0.0 Or Thetaa >= halfPi + ObliqueD) Then
                         GoTo aa
                     End If
 
 
-                    NUM(ii) = Thetaa - PR - Pai
+                    angle(ii) = Thetaa - halfPi - PI
                     GoTo ppp '離開DO-LOOP UNTIL而跳到PPP接下一行
 aa:
                 Loop
@@ -720,23 +718,23 @@ ppp:
 
             seed = Idum
             For i = 1 To nspec
-                omg = 1 / (df1 * (i - 1))
-                Newton(d, omg)
+                period = 1 / (df1 * (i - 1))
+                Newton(d, period)
 
                 '按頻率..........................
-                wb = k * x
-                asw = k * y
+                kx = k * x
+                ky = k * y
                 '按方向............................
                 For ii = 1 To numD
                     ran = (12869 * seed + 6925) Mod 32768
                     ranNum1 = ran / 2 ^ 15
-                    ranP = ranNum1 * PI
+                    ranP = ranNum1 * pi2
                     seed = ran
-                    lomg = PI * df1 * (i - 1)
+                    omega = pi2 * df1 * (i - 1)
                     If spc(i) <> 0 Then
                         serN = serN + Sqrt(2 * df1 * spc(i) / numD) *
-                        Math.Cos(wb * Math.Cos(NUM(ii)) +
-                        asw * Math.Sin(NUM(ii)) - lomg * time + ranP)
+                        Math.Cos(kx * Math.Cos(angle(ii)) +
+                        ky * Math.Sin(angle(ii)) - omega * time + ranP)
                     End If
                 Next
 
@@ -750,22 +748,22 @@ ppp:
           ByVal T13 As Double, ByVal nspec As Integer, ByVal numD As Integer, ByVal Smax As Double, ByVal mainD As Double)
             Dim dirSign As Double
             Dim spc(4096) As Double
-            Dim NUM(60) As Double
+            Dim angle(60) As Double
             Dim i As Integer
             Dim ii As Integer
             Dim f As Double
             Dim f1 As Double
             Dim f2 As Double
-            Dim omg As Double
-            Dim wb As Double
-            Dim asw As Double
+            Dim period As Double
+            Dim kx As Double
+            Dim ky As Double
             Dim ranNum1 As Double
             Dim ranP As Double
             Dim Theta As Double
             Dim serN As Double
             Dim ran As Integer
             Dim ranNum2 As Double
-            Dim lomg As Double
+            Dim omega As Double
             Dim wid As Double
             Dim main_s As Double = 1
             Dim main_e As Double = 20
@@ -773,9 +771,8 @@ ppp:
             Dim df_e As Double = 1.0 / main_e
             Dim df1 As Double
             df1 = (df_s - df_e) / nspec
-            Dim Pai As Double = Math.PI
-            Dim PI As Double = 2 * Math.PI
-            Dim PR As Double = Pai / 2
+            Dim pi2 As Double = 2 * Math.PI
+            Dim halfPi As Double = PI / 2
             Dim Idum As Integer = 13
             Dim Ndum As Integer = 13
             Dim seed As Integer
@@ -783,13 +780,13 @@ ppp:
             Dim Num2 As Integer
             Dim Numw As Integer
             Dim Num1 As Integer
-            Dim XXX As Integer
+            Dim n As Integer
             Dim co As Double
             Dim c1 As Double
             Dim c2 As Double
             Dim Thetaa As Double
             Dim pfi As Double
-            Dim ObliqueD As Double = mainD / 180 * Pai
+            Dim ObliqueD As Double = mainD / 180 * PI
 
             '以下
             Dim cHs As Double = 0.205 * H13 ^ 2
@@ -818,7 +815,7 @@ ppp:
                 Numw = Numw * (Num2 - 1)
                 Num2 = Num2 - 2
             Loop While Num2 > 0
-            co = (Pai * Numw) / Num1
+            co = (PI * Numw) / Num1
             seed = Ndum
             For ii = 1 To numD
                 Do
@@ -827,17 +824,17 @@ ppp:
                     seed = ran
                     ranP = ranNum2 * co
                     Theta = 0.0
-                    pfi = Pai
+                    pfi = PI
                     Do
                         Thetaa = (Theta + pfi) / 2.0
                         wid = pfi - Theta
 
                         c1 = Thetaa
-                        c2 = Thetaa - PR
-                        For XXX = 1 To Iww
-                            c1 = (Math.Sin(c2) * (Math.Cos(c2) ^ (2 * XXX - 1)) +
-                            ((2 * (XXX) - 1) * (c1))) / (2 * (XXX))
-                        Next 'NEXT XXX
+                        c2 = Thetaa - halfPi
+                        For n = 1 To Iww
+                            c1 = (Math.Sin(c2) * (Math.Cos(c2) ^ (2 * n - 1)) +
+                            ((2 * (n) - 1) * (c1))) / (2 * (n))
+                        Next 'NEXT n
                         c1 = c1 - ranP
                         If c1 = 0.0 Then
                             Exit Do
@@ -854,14 +851,14 @@ ppp:
                             End If
                         End If
 
-                    Loop While wid >= Pai / 360
+                    Loop While wid >= PI / 360
                     If mainD <> 0 Then
-                        Thetaa -= PR - ObliqueD
+                        Thetaa -= halfPi - ObliqueD
                     End If
-                    If dirSign > 0 And (Thetaa <= ObliqueD - PR Or Thetaa >= Pai) Or dirSign < 0 And (Thetaa <= 0.0 Or Thetaa >= PR + ObliqueD) Then
+                    If dirSign > 0 And (Thetaa <= ObliqueD - halfPi Or Thetaa >= PI) Or dirSign < 0 And (Thetaa <= 0.0 Or Thetaa >= halfPi + ObliqueD) Then
                         GoTo aa
                     End If
-                    NUM(ii) = Thetaa - PR - Pai
+                    angle(ii) = Thetaa - halfPi - PI
                     GoTo ppp '離開DO-LOOP UNTIL而跳到PPP接下一行
 aa:
                 Loop
@@ -873,23 +870,23 @@ ppp:
 
             seed = Idum
             For i = 1 To nspec
-                omg = 1 / (df1 * (i - 1))
-                Newton(d, omg)
+                period = 1 / (df1 * (i - 1))
+                Newton(d, period)
 
                 '按頻率..........................
-                wb = k * x
-                asw = k * y
+                kx = k * x
+                ky = k * y
                 '按方向............................
                 For ii = 1 To numD
                     ran = (12869 * seed + 6925) Mod 32768
                     ranNum1 = ran / 2 ^ 15
-                    ranP = ranNum1 * PI
+                    ranP = ranNum1 * pi2
                     seed = ran
-                    lomg = PI * df1 * (i - 1)
+                    omega = pi2 * df1 * (i - 1)
                     If spc(i) <> 0 Then
                         serN = serN + Sqrt(2 * df1 * spc(i) / numD) *
-                        Math.Cos(wb * Math.Cos(NUM(ii)) +
-                        asw * Math.Sin(NUM(ii)) - lomg * time + ranP)
+                        Math.Cos(kx * Math.Cos(angle(ii)) +
+                        ky * Math.Sin(angle(ii)) - omega * time + ranP)
                     End If
                 Next
 
